@@ -110,7 +110,7 @@ Friend Class ActivationForm
 
     'Button proceed is clicked
     Private Sub btnProceed_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If radioPurchaseKey.Checked = True Then
+        If radioTrial.Checked = True Then
             'Send user info to server to request for a trial date
             Me.Cursor = Cursors.WaitCursor
 

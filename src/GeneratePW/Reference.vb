@@ -287,4 +287,16 @@ Namespace GeneratePW
         End Property
     End Class
     
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub GetPWCompletedEventHandler(ByVal sender As Object, ByVal e As GetPWCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub GenPWDictionaryCompletedEventHandler(ByVal sender As Object, ByVal e As GenPWDictionaryCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub GenWordCompletedEventHandler(ByVal sender As Object, ByVal e As GenWordCompletedEventArgs)
+    
 End Namespace

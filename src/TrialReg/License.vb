@@ -21,7 +21,7 @@ Namespace TrialReg
         '''<remarks/>
         Public Sub New()
             MyBase.New
-            Me.Url = Global.LicenseControl.My.MySettings.Default.LicenseControl_TrialReg_License
+            Me.Url = Global.LicenseControl.Properties.Settings.Default.LicenseControl_TrialReg_License
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 Me.UseDefaultCredentials = true
                 Me.useDefaultCredentialsSetExplicitly = false

@@ -50,4 +50,12 @@ Namespace TrialReg
             End Get
         End Property
     End Class
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub LicRegCompletedEventHandler(ByVal sender As Object, ByVal e As LicRegCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub TrialRequestCompletedEventHandler(ByVal sender As Object, ByVal e As TrialRequestCompletedEventArgs)
 End Namespace
