@@ -106,7 +106,7 @@ Partial Class ActivationForm
         Me.btnReturn.Name = "btnReturn"
         Me.btnReturn.Size = New System.Drawing.Size(75, 23)
         Me.btnReturn.TabIndex = 5
-        Me.btnReturn.Text = "Return"
+        Me.btnReturn.Text = "Cancel"
         Me.btnReturn.UseVisualStyleBackColor = True
         AddHandler Me.btnReturn.Click, AddressOf Me.btnReturn_Click
         '
@@ -142,7 +142,7 @@ Partial Class ActivationForm
         Me.btnProceed.Name = "btnProceed"
         Me.btnProceed.Size = New System.Drawing.Size(75, 23)
         Me.btnProceed.TabIndex = 3
-        Me.btnProceed.Text = "Proceed"
+        Me.btnProceed.Text = "Next"
         Me.btnProceed.UseVisualStyleBackColor = True
         AddHandler Me.btnProceed.Click, AddressOf Me.btnProceed_Click
         '
