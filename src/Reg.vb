@@ -74,7 +74,4 @@ Public Class Reg
     Private Shared Sub start()
         ActivationForm.CPUThread = ActivationForm.GetProcessorId()
     End Sub
-
-    Public Sub New()
-    End Sub
 End Class
